@@ -1,0 +1,51 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class MainCanvasBase
+    Inherits System.Windows.Forms.UserControl
+
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            _inputBitmap.Dispose()
+            _inputMiniBitmap.Dispose()
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.pbxMain = New System.Windows.Forms.PictureBox()
+        CType(Me.pbxMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'pbxMain
+        '
+        Me.pbxMain.Location = New System.Drawing.Point(0, 0)
+        Me.pbxMain.Name = "pbxMain"
+        Me.pbxMain.Size = New System.Drawing.Size(0, 0)
+        Me.pbxMain.SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
+        Me.pbxMain.TabIndex = 2
+        Me.pbxMain.TabStop = False
+        '
+        'MainCanvasBase
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScroll = True
+        Me.AutoSize = True
+        Me.AutoSizeMode = System.Windows.Forms.AutoSizeMode.GrowAndShrink
+        Me.BackColor = System.Drawing.SystemColors.Control
+        Me.Controls.Add(Me.pbxMain)
+        Me.Name = "MainCanvasBase"
+        Me.Size = New System.Drawing.Size(3, 3)
+        CType(Me.pbxMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Protected Friend WithEvents pbxMain As System.Windows.Forms.PictureBox
+
+End Class
