@@ -235,6 +235,18 @@ Public Class MainCanvasBase
         redoStack.Clear()
     End Sub
 
+    ''' <summary>
+    ''' Drops the frame and any click mode, and tells listeners that the region is gone.
+    ''' </summary>
+    Public Sub SetRegion()
+        cond = DragCondition.None
+        clickCond = ClickCondition.None
+        sPoint = Point.Empty
+        ePoint = Point.Empty
+        RaiseEvent RegionDeleted()
+        pbxMain.Invalidate()
+    End Sub
+
     '破壊されるやり直し用スタックに加えた後にやり直し用スタックをクリア
     Protected Sub InsertUndoStack(str As String, bmpbackup As Boolean, Optional rotate As RotateFlipType = RotateFlipType.RotateNoneFlipNone)
         ' Each entry snapshots the frame, the drag and click state, and optionally the bitmap
@@ -979,6 +991,125 @@ Public Class MainCanvasBase
         End Try
     End Sub
 
+#End Region
+
+#Region "pictureBox1_MouseUp    クリックで進める操作（オート・傾き補正）を完了する"
+    ''' <summary>
+    ''' Each left release in the auto and tilt modes takes the point recorded in tmpPoint as that
+    ''' step's click and moves on to the next step.
+    ''' </summary>
+    Protected Sub PictureBox1_MouseUp(sender As Object, e As MouseEventArgs) Handles pbxMain.MouseUp
+        If e.Button <> MouseButtons.Left Then Exit Sub
+        If cond = DragCondition.TiltModify OrElse cond = DragCondition.TiltModifyV Then
+            If clickCond = ClickCondition.First Then
+                pFirst = tmpPoint
+                clickCond = ClickCondition.Second
+                RaiseEvent StatusMessage("[傾き補正] 終点を決定してください。")
+            Else
+                pSecond = tmpPoint
+                Dim vertical As Boolean = (cond = DragCondition.TiltModifyV)
+                ' The undo entry made by the tilt must hold no click mode.
+                cond = DragCondition.None
+                clickCond = ClickCondition.None
+                If vertical Then
+                    TiltImageV(pFirst, pSecond)
+                Else
+                    TiltImage(pFirst, pSecond)
+                End If
+                SetRegion()
+                RaiseEvent StatusMessage("傾き補正を適用しました。")
+            End If
+        ElseIf cond = DragCondition.AutoPassport OrElse cond = DragCondition.AutoOriginal Then
+            Dim title As String = If(cond = DragCondition.AutoPassport, "[パスポートトリミング] ", "[オートトリミング] ")
+            Select Case clickCond
+                Case ClickCondition.Center
+                    xCenter = tmpPoint.X
+                    clickCond = ClickCondition.Head
+                    RaiseEvent StatusMessage(title & "頭の頂点を決定してください。")
+                Case ClickCondition.Head
+                    yHead = tmpPoint.Y
+                    clickCond = ClickCondition.Chin
+                    RaiseEvent StatusMessage(title & "あごの頂点を決定してください。")
+                Case ClickCondition.Chin
+                    yChin = tmpPoint.Y
+                    PlaceFaceFrame()
+            End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Places the frame from the face height. A passport photo is 45 mm high with a 34 mm face and
+    ''' 4 mm above the crown; the original layout gives the face half the height, a quarter above.
+    ''' </summary>
+    Private Sub PlaceFaceFrame()
+        Dim face As Single = yChin - yHead
+        Dim height, top As Single
+        If cond = DragCondition.AutoPassport Then
+            height = face * 45 / 34
+            top = yHead - height * 4 / 45
+        Else
+            height = face * 2
+            top = yHead - height / 4
+        End If
+        Dim width As Single = height * _settings.PhotoRatio
+        sPoint = New Point(CInt(xCenter - width / 2), CInt(top))
+        ePoint = New Point(CInt(xCenter + width / 2), CInt(top + height))
+        cond = DragCondition.Created
+        clickCond = ClickCondition.None
+        RaiseEvent RegionCreated()
+        PreviewPictureBox.Image = PreviewImage()
+        pbxMain.Invalidate()
+    End Sub
+#End Region
+
+#Region "GetNewPoints()    ドラッグ中の枠の座標"
+    ''' <summary>
+    ''' Returns the frame that the current drag makes, in display coordinates, without changing
+    ''' any state. The frame keeps the photo size's ratio (width / height).
+    ''' </summary>
+    Public Sub GetNewPoints(ByRef newS As Point, ByRef newE As Point)
+        newS = sPoint
+        newE = ePoint
+        Select Case cond
+            Case DragCondition.Creating
+                FrameFrom(sPos, Math.Sign(ePos.X - sPos.X), Math.Sign(ePos.Y - sPos.Y), Math.Abs(ePos.X - sPos.X), newS, newE)
+            Case DragCondition.Moving
+                Dim dx As Integer = ePos.X - sPos.X, dy As Integer = ePos.Y - sPos.Y
+                If IsMovingLimit Then
+                    dx = Math.Max(-sPoint.X, Math.Min(dx, CInt(_inputBitmap.Width * _scale) - ePoint.X))
+                    dy = Math.Max(-sPoint.Y, Math.Min(dy, CInt(_inputBitmap.Height * _scale) - ePoint.Y))
+                End If
+                newS = New Point(sPoint.X + dx, sPoint.Y + dy)
+                newE = New Point(ePoint.X + dx, ePoint.Y + dy)
+            Case DragCondition.SizingSE, DragCondition.SizingEast
+                FrameFrom(sPoint, 1, 1, Math.Max(1, ePos.X - sPoint.X), newS, newE)
+            Case DragCondition.SizingNW
+                FrameFrom(ePoint, -1, -1, Math.Max(1, ePoint.X - ePos.X), newS, newE)
+            Case DragCondition.SizingNE
+                FrameFrom(New Point(sPoint.X, ePoint.Y), 1, -1, Math.Max(1, ePos.X - sPoint.X), newS, newE)
+            Case DragCondition.SizingSW, DragCondition.SizingWest
+                FrameFrom(New Point(ePoint.X, sPoint.Y), -1, 1, Math.Max(1, ePoint.X - ePos.X), newS, newE)
+            Case DragCondition.SizingSouth
+                FrameFrom(sPoint, 1, 1, Math.Max(1, ePos.Y - sPoint.Y) * _settings.PhotoRatio, newS, newE)
+            Case DragCondition.SizingNorth
+                FrameFrom(New Point(sPoint.X, ePoint.Y), 1, -1, Math.Max(1, ePoint.Y - ePos.Y) * _settings.PhotoRatio, newS, newE)
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' A frame of the given width and the photo ratio, reaching from the fixed corner towards
+    ''' (dirX, dirY). With MovingLimit on it is cut back to the displayed image.
+    ''' </summary>
+    Private Sub FrameFrom(corner As Point, dirX As Integer, dirY As Integer, width As Single, ByRef newS As Point, ByRef newE As Point)
+        Dim ratio As Single = _settings.PhotoRatio
+        If IsMovingLimit Then
+            width = Math.Min(width, If(dirX < 0, corner.X, CInt(_inputBitmap.Width * _scale) - corner.X))
+            width = Math.Min(width, If(dirY < 0, corner.Y, CInt(_inputBitmap.Height * _scale) - corner.Y) * ratio)
+        End If
+        Dim other As New Point(corner.X + If(dirX < 0, -1, 1) * CInt(width), corner.Y + If(dirY < 0, -1, 1) * CInt(width / ratio))
+        newS = New Point(Math.Min(corner.X, other.X), Math.Min(corner.Y, other.Y))
+        newE = New Point(Math.Max(corner.X, other.X), Math.Max(corner.Y, other.Y))
+    End Sub
 #End Region
 
 #Region "範囲作成完了イベントとメソッド"

@@ -36,7 +36,7 @@ Partial Public Class MainCanvas
     Public ReadOnly Property CreateImage() As Bitmap
         Get
             Try
-                If cond = DragCondition.NotSelected Then
+                If cond = DragCondition.None Then
                     Throw New Exception("選択範囲が選択されていない可能性があります。" & vbNewLine & _
                         "もう一度、範囲を選択してみてください。")
                 End If
@@ -95,7 +95,7 @@ Partial Public Class MainCanvas
     Private Sub pbxMain_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pbxMain.MouseUp
         If e.Button = MouseButtons.Left Then
             Select Case cond
-                Case DragCondition.NotSelected
+                Case DragCondition.None, DragCondition.AutoPassport, DragCondition.AutoOriginal, DragCondition.TiltModify, DragCondition.TiltModifyV
                     Exit Sub
             End Select
 
@@ -111,19 +111,19 @@ Partial Public Class MainCanvas
             ' InsertUndoStack runs while sPoint and ePoint still hold the corners from before the
             ' drag. The new corners are assigned only afterwards.
             Select Case cond
-                Case DragCondition.BeforeDragging
-                    cond = DragCondition.DragComplete
+                Case DragCondition.Moving
+                    cond = DragCondition.Created
                     InsertUndoStack("選択範囲の移動", False, RotateFlipType.RotateNoneFlipNone)
 
-                Case DragCondition.DragArrowNW, DragCondition.DragArrowSE, DragCondition.DragArrowNE, DragCondition.DragArrowSW, DragCondition.DragArrowN, DragCondition.DragArrowS, DragCondition.DragArrowE, DragCondition.DragArrowW
-                    cond = DragCondition.DragComplete
+                Case DragCondition.SizingNW, DragCondition.SizingSE, DragCondition.SizingNE, DragCondition.SizingSW, DragCondition.SizingNorth, DragCondition.SizingSouth, DragCondition.SizingEast, DragCondition.SizingWest
+                    cond = DragCondition.Created
                     InsertUndoStack("選択範囲のサイズ変更", False, RotateFlipType.RotateNoneFlipNone)
 
             End Select
             sPoint = newsPoint
             ePoint = neweEpoint
-            ' Every path through the drag ends in DragComplete, so the selection is painted.
-            cond = DragCondition.DragComplete
+            ' Every path through the drag ends in Created, so the selection is painted.
+            cond = DragCondition.Created
             ' The preview is rebuilt from the corners just committed.
             PreviewPictureBox.Image = PreviewImage()
             pbxMain.Invalidate()
@@ -148,7 +148,7 @@ Partial Public Class MainCanvas
         If Not IsNothing(_inputBitmap) Then
             e.Graphics.InterpolationMode = InterpolationMode.High
             e.Graphics.DrawImage(_inputBitmap, 0.0F, 0.0F, CSng(_scale * _inputBitmap.Width), CSng(_scale * _inputBitmap.Height))
-            If cond = DragCondition.DragComplete Then
+            If cond = DragCondition.Created Then
                 Dim cPen As Pen = New Pen(Color.Navy, DragLineWidth)
                 Dim sbr As SolidBrush = New SolidBrush(Color.FromArgb(128, 0, 0, 0))
                 ' The shading is four bands around the selection. The bottom and right bands start

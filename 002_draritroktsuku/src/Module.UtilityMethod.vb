@@ -114,11 +114,12 @@ Public Class CommonMethods
 				Dim setting As Settings
 
 				Dim serializer As New Xml.Serialization.XmlSerializer(GetType(Settings))
-				Dim fips As New IO.FileStream(folderPath & "\ktsuku\DefaultSettings.xml", IO.FileMode.Open, IO.FileAccess.Read)
+				' Using closes the file also when it cannot be parsed, so SaveDefault can rewrite it.
+				Using fips As New IO.FileStream(folderPath & "\ktsuku\DefaultSettings.xml", IO.FileMode.Open, IO.FileAccess.Read)
 
-				setting = DirectCast(serializer.Deserialize(fips), Settings)
+					setting = DirectCast(serializer.Deserialize(fips), Settings)
 
-				fips.Close()
+				End Using
 
 				Return setting
 

@@ -192,6 +192,9 @@ Public Class SizeSet
     Public Sub New()
         MyBase.New()
     End Sub
+    Public Sub New(ByVal NewName As String, ByVal NewHeight As Integer, ByVal NewWidth As Integer)
+        MyBase.New(NewName, New Size(NewWidth, NewHeight))
+    End Sub
 End Class
 
 Public Class SizeSetCollection
