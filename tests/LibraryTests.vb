@@ -30,7 +30,8 @@ Public Class CanvasTests
 
     <Test>
     Public Sub RotateUndoRedoTurnTheImageAndRaiseTheEnableEvents()
-        canvas.SetImage(ImageFile(200, 100, "rotate.png"))
+        ' A JPEG loads as a 24-bit image, which libgdiplus cannot turn once it has been drawn.
+        canvas.SetImage(ImageFile(200, 100, "rotate.jpg"))
         Dim events As New List(Of String)
         AddHandler canvas.UndoEnableChanged, Sub() events.Add("undo " & canvas.UndoEnabled)
         AddHandler canvas.RedoEnableChanged, Sub() events.Add("redo " & canvas.RedoEnabled)

@@ -32,7 +32,7 @@ Public Module TestSupport
     Public Function ImageFile(width As Integer, height As Integer, name As String) As String
         Dim path As String = IO.Path.Combine(WorkFolder, name)
         Using bmp As Bitmap = SolidBitmap(width, height, Color.SteelBlue)
-            bmp.Save(path, Imaging.ImageFormat.Png)
+            bmp.Save(path, If(name.EndsWith(".jpg"), Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Png))
         End Using
         Return path
     End Function

@@ -191,6 +191,9 @@ Public Class MainCanvasBase
             Else
                 PropertyItems = Nothing
             End If
+            ' libgdiplus crashes turning a 24-bit image (a JPEG) once it has been drawn; the 32-bit
+            ' copy made here turns safely.
+            _inputBitmap = New Bitmap(_inputBitmap)
 
             ''解像度の設定によって画像のサイズが変わってしまうのを防ぐ
             _inputBitmap.SetResolution(Graphics.FromHwnd(Handle).DpiX, Graphics.FromHwnd(Handle).DpiY)
