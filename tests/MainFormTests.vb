@@ -49,6 +49,16 @@ Public Class OptionSettingFormTests
         Assert.AreEqual({"-trim", False, 80}, New Object() {settings("FnameText"), settings("MovingLimit"), settings("OutputQuality")})
     End Sub
 
+    <Test>
+    Public Sub ASaveKeepsTheDefaultsForTheNextStart()
+        Dim type As Type = ProgramSettings().GetType()
+        Dim thisStart = CType(Activator.CreateInstance(type, True), Configuration.ApplicationSettingsBase)
+        Assert.AreEqual("後に", thisStart("FnameIchi"))
+        thisStart.Save()
+        Dim nextStart = CType(Activator.CreateInstance(type, True), Configuration.ApplicationSettingsBase)
+        Assert.AreEqual({"後に", "_"}, New Object() {nextStart("FnameIchi"), nextStart("FnameText")})
+    End Sub
+
 End Class
 
 Public Class SaveTests

@@ -118,7 +118,6 @@ Partial Class SizeAddForm
         Me.nudHeight.Name = "nudHeight"
         Me.nudHeight.Size = New System.Drawing.Size(80, 23)
         Me.nudHeight.TabIndex = 1
-        Me.nudHeight.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.nudHeight.Value = New Decimal(New Integer() {320, 0, 0, 0})
         '
         'Label3
@@ -137,7 +136,6 @@ Partial Class SizeAddForm
         Me.nudWidth.Name = "nudWidth"
         Me.nudWidth.Size = New System.Drawing.Size(80, 23)
         Me.nudWidth.TabIndex = 2
-        Me.nudWidth.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.nudWidth.Value = New Decimal(New Integer() {240, 0, 0, 0})
         '
         'SizeAddForm
