@@ -118,7 +118,8 @@ Public Class MainForm
             SaveFileDialog1.InitialDirectory = My.Settings.OutputFolder
         End If
         SaveFileDialog1.FileName = OutputFileName(MainCanvas1.InputFileName)
-        SaveFileDialog1.Filter = format.ToString().ToUpper() & " (*" & IO.Path.GetExtension(SaveFileDialog1.FileName) & ")|*" & IO.Path.GetExtension(SaveFileDialog1.FileName)
+        Dim extension As String = IO.Path.GetExtension(SaveFileDialog1.FileName)
+        SaveFileDialog1.Filter = format.ToString().ToUpper() & " (*" & extension & ")|*" & extension
         If SaveFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             SaveImage(image, SaveFileDialog1.FileName, format)
             My.Settings.OutputFolder = IO.Path.GetDirectoryName(SaveFileDialog1.FileName)
