@@ -72,6 +72,8 @@ Public Class CanvasTests
     <TestCase(False, 149, 66, 251, 202)>
     Public Sub ThreeClicksPlaceTheFaceFrame(passport As Boolean, left As Integer, top As Integer, right As Integer, bottom As Integer)
         canvas.SetImage(ImageFile(400, 400, "face.png"))
+        Dim created As Boolean
+        AddHandler canvas.RegionCreated, Sub() created = True
         If passport Then canvas.AutoPassport() Else canvas.AutoOriginal()
         Click(canvas, 200, 5)
         Click(canvas, 5, 100)
@@ -79,7 +81,7 @@ Public Class CanvasTests
         ' The face is 68 high: a passport frame is 90 high from 92, the original one 136 from 66.
         Assert.AreEqual(Rectangle.FromLTRB(left, top, right, bottom), canvas.Frame)
         Assert.AreEqual(cmnlib.DragCondition.Created, canvas.DragCondition)
-        Assert.IsNotNull(canvas.PreviewPictureBox.Image)
+        Assert.IsTrue(created)
     End Sub
 
     <Test>

@@ -129,3 +129,36 @@ Public Class SaveTests
     End Sub
 
 End Class
+
+Public Class PreviewTests
+
+    Private Function Pixels(image As Image) As Byte()
+        Using stream As New IO.MemoryStream()
+            image.Save(stream, Imaging.ImageFormat.Png)
+            Return stream.ToArray()
+        End Using
+    End Function
+
+    <Test>
+    Public Sub UndoingAMoveShowsTheRestoredFrameInThePreview()
+        Dim path As String = IO.Path.Combine(WorkFolder, "halves.png")
+        Using bmp As Bitmap = SolidBitmap(300, 200, Color.Red), g As Graphics = Graphics.FromImage(bmp)
+            g.FillRectangle(Brushes.Blue, 150, 0, 150, 200)
+            bmp.Save(path, Imaging.ImageFormat.Png)
+        End Using
+        Using f As New MainForm()
+            f.Show()
+            Dim canvas As MainCanvas = Find(Of MainCanvas)(f, "MainCanvas1")
+            Dim preview As PictureBox = Find(Of PictureBox)(f, "pbxPreview")
+            canvas.SetImage(path)
+            Drag(canvas, New Point(10, 10), New Point(70, 200))
+            Dim before As Byte() = Pixels(canvas.PreviewImage())
+            Drag(canvas, New Point(40, 50), New Point(200, 50))
+            Assert.AreNotEqual(before, Pixels(preview.Image))
+            CType(CType(f.MainMenuStrip.Items(1), ToolStripMenuItem).DropDownItems("元に戻すUToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+            Assert.AreEqual(before, Pixels(preview.Image))
+            canvas.SavedFlg = True
+        End Using
+    End Sub
+
+End Class

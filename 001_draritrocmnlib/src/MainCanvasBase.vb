@@ -1060,7 +1060,6 @@ Public Class MainCanvasBase
         cond = DragCondition.Created
         clickCond = ClickCondition.None
         RaiseEvent RegionCreated()
-        PreviewPictureBox.Image = PreviewImage()
         pbxMain.Invalidate()
     End Sub
 #End Region

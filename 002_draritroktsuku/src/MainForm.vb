@@ -77,6 +77,10 @@ Public Class MainForm
     Private Sub MainCanvas1_SelectedRegionDeleted() Handles MainCanvas1.SelectedRegionDeleted
         pbxPreview.Image = Nothing
     End Sub
+
+    Private Sub MainCanvas1_SelectedRegionCreated() Handles MainCanvas1.SelectedRegionCreated
+        pbxPreview.Image = MainCanvas1.PreviewImage()
+    End Sub
 #End Region
 
 #Region "サイズ"

@@ -358,7 +358,6 @@ Partial Class OptionSettingForm
         Me.nudFileSize.Name = "nudFileSize"
         Me.nudFileSize.Size = New System.Drawing.Size(63, 23)
         Me.nudFileSize.TabIndex = 3
-        Me.nudFileSize.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.nudFileSize.Value = New Decimal(New Integer() {50, 0, 0, 0})
         '
         'nudQuality
@@ -368,7 +367,6 @@ Partial Class OptionSettingForm
         Me.nudQuality.Name = "nudQuality"
         Me.nudQuality.Size = New System.Drawing.Size(63, 23)
         Me.nudQuality.TabIndex = 3
-        Me.nudQuality.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.nudQuality.Value = New Decimal(New Integer() {95, 0, 0, 0})
         '
         'Label11
