@@ -32,12 +32,14 @@ Public Class CanvasTests
     Public Sub RotateUndoRedoTurnTheImageAndRaiseTheEnableEvents()
         ' A JPEG loads as a 24-bit image, which libgdiplus cannot turn once it has been drawn.
         canvas.SetImage(ImageFile(200, 100, "rotate.jpg"))
+        Assert.AreEqual(New Size(200, 100), canvas.Size)
         Dim events As New List(Of String)
         AddHandler canvas.UndoEnableChanged, Sub() events.Add("undo " & canvas.UndoEnabled)
         AddHandler canvas.RedoEnableChanged, Sub() events.Add("redo " & canvas.RedoEnabled)
 
         canvas.RotateRight()
         Assert.AreEqual(New Size(100, 200), canvas.Image.Size)
+        Assert.AreEqual(New Size(100, 200), canvas.Size)
         canvas.Undo()
         Assert.AreEqual(New Size(200, 100), canvas.Image.Size)
         canvas.Redo()
@@ -46,11 +48,19 @@ Public Class CanvasTests
     End Sub
 
     <Test>
-    Public Sub AFileThatIsNoImageThrowsAndLeavesNoImage()
+    Public Sub AFileThatIsNoImageThrowsAndLeavesNoImageOrFrame()
+        ' The program releases the image it shows before it opens the next one.
+        canvas.SetImage(ImageFile(200, 100, "before.png"))
+        Mouse(canvas, "Down", 20, 20)
+        Mouse(canvas, "Move", 60, 80)
+        canvas.ImageRelease()
+        Assert.IsFalse(canvas.ImageFlg)
         Dim path As String = IO.Path.Combine(WorkFolder, "broken.png")
         IO.File.WriteAllText(path, "not an image")
         Assert.Catch(Of Exception)(Sub() canvas.SetImage(path))
         Assert.IsFalse(canvas.ImageFlg)
+        Mouse(canvas, "Move", 70, 90)
+        Assert.AreEqual(cmnlib.DragCondition.None, canvas.DragCondition)
     End Sub
 
     <TestCase(False, 110, 20)>

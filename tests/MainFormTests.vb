@@ -22,6 +22,8 @@ Public Class SizeFindFormTests
             Assert.AreNotEqual(DialogResult.OK, f.DialogResult)
             Assert.IsTrue(f.Visible)
         End Using
+        ' A list made without a table gets the columns that the search sorts by.
+        Assert.AreEqual("career, maker, name", New MobileNameList()._table.DefaultView.Sort)
     End Sub
 
 End Class

@@ -69,6 +69,7 @@ Public Class BrightenForm
             .DrawImage(image, New Drawing.Rectangle(0, 0, bmp.Width, bmp.Height), 0, 0, image.Width, image.Height, Drawing.GraphicsUnit.Pixel, ia)
             .Dispose()
         End With
+        ia.Dispose()
         Return bmp
     End Function
 

@@ -76,6 +76,7 @@ Public Class ColorForm
         g.DrawImage(image, New Rectangle(0, 0, img.Width, img.Height), _
             0, 0, image.Width, image.Height, GraphicsUnit.Pixel, ia)
         g.Dispose()
+        ia.Dispose()
         Return img
     End Function
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click

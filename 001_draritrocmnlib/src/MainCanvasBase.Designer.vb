@@ -4,10 +4,10 @@ Partial Class MainCanvasBase
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        If disposing AndAlso components IsNot Nothing Then
-            _inputBitmap.Dispose()
-            _inputMiniBitmap.Dispose()
-            components.Dispose()
+        If disposing Then
+            If _inputBitmap IsNot Nothing Then _inputBitmap.Dispose()
+            If _inputMiniBitmap IsNot Nothing Then _inputMiniBitmap.Dispose()
+            If components IsNot Nothing Then components.Dispose()
         End If
         MyBase.Dispose(disposing)
     End Sub

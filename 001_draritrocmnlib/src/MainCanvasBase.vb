@@ -180,7 +180,7 @@ Public Class MainCanvasBase
             'http://www.atmarkit.co.jp/bbs/phpBB/viewtopic.php?topic=10959&forum=10
             myStream = New FileStream(Filename, FileMode.Open, FileAccess.Read)
             _inputFileName = Filename
-            ' Filesteamを閉じても、Bitmapオブジェクトは有効のまま。
+            ' このBitmapはFilestreamを閉じると無効になるため、下で閉じる前にコピーする。
             _inputBitmap = New Bitmap(myStream)
             '===================================================================
             '画面サイズを可能な限り画像サイズに合わせる
@@ -191,15 +191,18 @@ Public Class MainCanvasBase
             Else
                 PropertyItems = Nothing
             End If
-            ' libgdiplus crashes turning a 24-bit image (a JPEG) once it has been drawn; the 32-bit
-            ' copy made here turns safely.
+            ' The copy, made while the stream is open, stays valid once it is closed. It is also
+            ' 32-bit: libgdiplus crashes turning a 24-bit image (a JPEG) once it has been drawn.
             _inputBitmap = New Bitmap(_inputBitmap)
 
             ''解像度の設定によって画像のサイズが変わってしまうのを防ぐ
-            _inputBitmap.SetResolution(Graphics.FromHwnd(Handle).DpiX, Graphics.FromHwnd(Handle).DpiY)
+            Using screen As Graphics = Graphics.FromHwnd(Handle)
+                _inputBitmap.SetResolution(screen.DpiX, screen.DpiY)
+            End Using
 
             ' The display copy is the full image times _scale. For example, 3000×2000 at 0.33
             ' gives 990×660.
+            If Not IsNothing(_inputMiniBitmap) Then _inputMiniBitmap.Dispose()
             _inputMiniBitmap = New Bitmap(CInt(_inputBitmap.Width * _scale), CInt(_inputBitmap.Height * _scale))
             Dim g As Graphics = Graphics.FromImage(_inputMiniBitmap)
             g.InterpolationMode = Drawing2D.InterpolationMode.High
@@ -716,6 +719,9 @@ Public Class MainCanvasBase
     Public Sub ImageRelease()
         If Not IsNothing(_inputBitmap) Then
             _inputBitmap.Dispose()
+            _inputBitmap = Nothing
+            ' The frame and the history belong to the released image.
+            PhotoSizeChange()
         End If
     End Sub
 #End Region
@@ -1159,7 +1165,7 @@ Public Class MainCanvasBase
 
 #Region "pbxMain_SizeChanged"
     Protected Sub pbxMain_SizeChanged(sender As Object, e As EventArgs) Handles pbxMain.SizeChanged
-        Me.Size = New Size(pbxMain.Size.Height, pbxMain.Size.Width)
+        Me.Size = New Size(pbxMain.Size.Width, pbxMain.Size.Height)
         RefreshImage()
     End Sub
 #End Region
@@ -1174,6 +1180,7 @@ Public Class MainCanvasBase
         Dim g As Graphics
         If Not IsNothing(_inputBitmap) Then
             Try
+                If Not IsNothing(_inputMiniBitmap) Then _inputMiniBitmap.Dispose()
                 _inputMiniBitmap = New Bitmap(CInt(_inputBitmap.Width * _scale), CInt(_inputBitmap.Height * _scale))
                 g = Graphics.FromImage(_inputMiniBitmap)
                 g.InterpolationMode = Drawing2D.InterpolationMode.High
@@ -1354,6 +1361,9 @@ Public Class MainCanvasBase
             End If
             If Not IsNothing(pthGrBrush) Then
                 pthGrBrush.Dispose()
+            End If
+            If Not IsNothing(myRgn) Then
+                myRgn.Dispose()
             End If
         End Try
     End Function

@@ -76,6 +76,8 @@ Partial Public Class MainCanvas
                 newGraphic = Graphics.FromImage(exportImage)
                 newGraphic.InterpolationMode = InterpolationMode.High
                 newGraphic.DrawImage(destImage, 0, 0, width, height)
+                newGraphic.Dispose()
+                destImage.Dispose()
                 Return exportImage
 
             Catch ex As Exception
@@ -129,6 +131,7 @@ Partial Public Class MainCanvas
             pbxMain.Invalidate()
 
             sbr.Dispose()
+            cPen.Dispose()
             g.Dispose()
         End If
     End Sub
@@ -201,6 +204,7 @@ Partial Public Class MainCanvas
                 e.Graphics.DrawRectangle(cPen, ePoint.X - DragAreaWidth, ePoint.Y - DragAreaWidth, DragAreaWidth * 2 + 1, DragAreaWidth * 2 + 1)
 
                 sbr.Dispose()
+                cPen.Dispose()
             End If
         End If
     End Sub

@@ -251,6 +251,7 @@ Public Class MainForm
         If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             MainCanvas1.SetImage(f.GetImage, "明るさ・コントラスト")
         End If
+        f.Dispose()
     End Sub
 
     Private Sub 色あいToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 色あいToolStripMenuItem.Click
@@ -258,6 +259,7 @@ Public Class MainForm
         If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             MainCanvas1.SetImage(f.GetImage, "色あい")
         End If
+        f.Dispose()
     End Sub
 #End Region
 
@@ -291,6 +293,7 @@ Public Class MainForm
             Dim row As DataGridViewRow = f.DataGridView1.SelectedRows(0)
             ChangePhotoSize(New SizeSet(row.Cells("name").Value, row.Cells("height").Value, row.Cells("width").Value))
         End If
+        f.Dispose()
     End Sub
 
     Private Sub オプションToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles オプションToolStripMenuItem.Click
@@ -298,6 +301,7 @@ Public Class MainForm
         If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             MainCanvas1.MovingLimit = My.Settings.MovingLimit
         End If
+        f.Dispose()
     End Sub
 #End Region
 

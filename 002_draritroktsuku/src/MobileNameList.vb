@@ -13,7 +13,7 @@ Public Class MobileNameList
         End With
     End Sub
     Public Sub New()
-        Me.New(New DataTable("nameList"))
+        _nameList = New DataTable("nameList")
         With _nameList
             ' Columns added by name default to String, so height and width hold text.
             .Columns.Add("career")

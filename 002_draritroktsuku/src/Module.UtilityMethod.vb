@@ -49,11 +49,11 @@ Public Class CommonMethods
 				System.Xml.Serialization.XmlSerializer(GetType(SizeSetCollection), _
 				New Type() {GetType(SizeSet)})
 
-			Dim fifs01 As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Open, IO.FileAccess.Read)
+			Using fifs01 As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Open, IO.FileAccess.Read)
 
-			photoSize = CType(serializer01.Deserialize(fifs01), SizeSetCollection)
+				photoSize = CType(serializer01.Deserialize(fifs01), SizeSetCollection)
 
-			fifs01.Close()
+			End Using
 
 			Return photoSize
 

@@ -64,6 +64,7 @@ Public Class SizeSelector
         ' Runs even when the dialog is cancelled, and selects whatever name the form's text box
         ' holds.
         LoadSizeSet(f.txtName.Text)
+        f.Dispose()
 
     End Sub
     ''' <summary>
@@ -78,6 +79,7 @@ Public Class SizeSelector
         f.nudWidth.Value = SelectedSizeSet.Width
         f.ShowDialog()
         LoadSizeSet(f.txtName.Text)
+        f.Dispose()
     End Sub
     ''' <summary>
     ''' サイズの一覧を表示する。
@@ -109,10 +111,10 @@ Public Class SizeSelector
 
         SetContextMenu()
 
-        ' FindItemWithText matches by prefix, so this can select a different name that begins with
-        ' the given text.
-        If Not IsNothing(ListView1.FindItemWithText(Name)) Then
-            SelectSize(ListView1.FindItemWithText(Name).Index)
+        ' Only a row whose name is the whole given text is selected. This form of the search
+        ' throws on an empty list, where the short form gave Nothing.
+        If ListView1.Items.Count > 0 AndAlso Not IsNothing(ListView1.FindItemWithText(Name, False, 0, False)) Then
+            SelectSize(ListView1.FindItemWithText(Name, False, 0, False).Index)
         End If
     End Sub
     ''' <summary>
