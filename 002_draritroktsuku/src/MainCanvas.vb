@@ -102,14 +102,10 @@ Partial Public Class MainCanvas
             End Select
 
             pbxMain.Refresh()
-            Dim g As Graphics = pbxMain.CreateGraphics()
 
-            Dim cPen As Pen = New Pen(Color.Navy, 1.0F)
-            Dim sbr As SolidBrush = New SolidBrush(Color.FromArgb(128, 255, 255, 255))
-            cPen.DashStyle = DashStyle.Dash
-            Dim newsPoint As Point
-            Dim neweEpoint As Point
-            GetNewPoints(newsPoint, neweEpoint)
+            Dim newSPoint As Point
+            Dim newEPoint As Point
+            GetNewPoints(newSPoint, newEPoint)
             ' InsertUndoStack runs while sPoint and ePoint still hold the corners from before the
             ' drag. The new corners are assigned only afterwards.
             Select Case cond
@@ -122,17 +118,13 @@ Partial Public Class MainCanvas
                     InsertUndoStack("選択範囲のサイズ変更", False, RotateFlipType.RotateNoneFlipNone)
 
             End Select
-            sPoint = newsPoint
-            ePoint = neweEpoint
+            sPoint = newSPoint
+            ePoint = newEPoint
             ' Every path through the drag ends in Created, so the selection is painted.
             cond = DragCondition.Created
             ' The preview is rebuilt from the corners just committed.
             PreviewPictureBox.Image = PreviewImage()
             pbxMain.Invalidate()
-
-            sbr.Dispose()
-            cPen.Dispose()
-            g.Dispose()
         End If
     End Sub
 
