@@ -89,9 +89,7 @@ Public Class SizeSelector
 
         ListView1.Items.Clear()
 
-        Dim li As ListViewItem
         For Each sz As SizeSet In scl.Items.ToArray
-            li = New ListViewItem
             ListView1.Items.Add(New ListViewItem(New String() {sz.Name, sz.Height, sz.Width}))
         Next
 
