@@ -45,13 +45,13 @@ Public Class CommonMethods
 
 			' SizeSet is given as an extra known type for the items. SavePhotoSize builds the same
 			' serializer, so saved files read back.
-			Dim serializer01 As New _
+			Dim serializer As New _
 				System.Xml.Serialization.XmlSerializer(GetType(SizeSetCollection), _
 				New Type() {GetType(SizeSet)})
 
-			Using fifs01 As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Open, IO.FileAccess.Read)
+			Using fifs As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Open, IO.FileAccess.Read)
 
-				photoSize = CType(serializer01.Deserialize(fifs01), SizeSetCollection)
+				photoSize = CType(serializer.Deserialize(fifs), SizeSetCollection)
 
 			End Using
 
@@ -74,7 +74,7 @@ Public Class CommonMethods
 
 		folderPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData)
 
-		Dim serializer01 As New _
+		Dim serializer As New _
 			System.Xml.Serialization.XmlSerializer(GetType(SizeSetCollection),
 			New Type() {GetType(SizeSet)})
 
@@ -85,11 +85,11 @@ Public Class CommonMethods
 		End If
 
 		' FileMode.Create truncates an existing file, so each save rewrites the whole collection.
-		Dim fifs01 As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Create, IO.FileAccess.Write)
+		Dim fifs As New IO.FileStream(folderPath & "\ktsuku\PhotoSize.xml", IO.FileMode.Create, IO.FileAccess.Write)
 
-		serializer01.Serialize(fifs01, photoSize)
+		serializer.Serialize(fifs, photoSize)
 
-		fifs01.Close()
+		fifs.Close()
 
 	End Sub
 
