@@ -29,7 +29,7 @@ Public Class SizeFindForm
     '-----------------------------------
     ' イベント
     '-----------------------------------
-    Private Sub SettingForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub SizeFindForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         '--------------------------------------------------
         ' 初期設定
         '
