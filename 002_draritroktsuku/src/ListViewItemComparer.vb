@@ -1,5 +1,5 @@
 ''' <summary>
-''' ListViewのリストアイテムでした
+''' ListViewの項目を列の値で並べ替える
 ''' </summary>
 ''' <remarks></remarks>
 Public Class ListViewItemComparer    'ListViewをClick時の並び変え
