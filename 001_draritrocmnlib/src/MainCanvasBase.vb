@@ -193,7 +193,9 @@ Public Class MainCanvasBase
             End If
             ' The copy, made while the stream is open, stays valid once it is closed. It is also
             ' 32-bit: libgdiplus crashes turning a 24-bit image (a JPEG) once it has been drawn.
-            _inputBitmap = New Bitmap(_inputBitmap)
+            Using loaded As Bitmap = _inputBitmap
+                _inputBitmap = New Bitmap(loaded)
+            End Using
 
             ''解像度の設定によって画像のサイズが変わってしまうのを防ぐ
             Using screen As Graphics = Graphics.FromHwnd(Handle)
